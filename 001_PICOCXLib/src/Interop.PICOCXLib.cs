@@ -238,5 +238,37 @@ namespace PICOCXLib
         void AboutBox();
     }
 
+    /// <summary>
+    /// This is the control's source (event) dispinterface, the one that ComSourceInterfaces names and
+    /// Init looks up by its IID. The sink helper implements no event, so none is declared here.
+    /// </summary>
+    [global::System.Runtime.InteropServices.ComImportAttribute()]
+    [global::System.Runtime.InteropServices.TypeLibTypeAttribute(global::System.Runtime.InteropServices.TypeLibTypeFlags.FHidden | global::System.Runtime.InteropServices.TypeLibTypeFlags.FDispatchable)]
+    [global::System.Runtime.InteropServices.GuidAttribute("65729F98-7CF3-11D4-9C0A-0090CCA09F35")]
+    [global::System.Runtime.InteropServices.InterfaceTypeAttribute(global::System.Runtime.InteropServices.ComInterfaceType.InterfaceIsIDispatch)]
+    public interface _DPICOCXEvents
+    {
+    }
+
+    /// <summary>
+    /// The managed face of _DPICOCXEvents. The runtime hands event connections made through it to
+    /// _DPICOCXEvents_EventProvider.
+    /// </summary>
+    [global::System.Runtime.InteropServices.ComEventInterfaceAttribute(typeof(PICOCXLib._DPICOCXEvents), typeof(PICOCXLib._DPICOCXEvents_EventProvider))]
+    [global::System.Runtime.InteropServices.TypeLibTypeAttribute(global::System.Runtime.InteropServices.TypeLibTypeFlags.FHidden)]
+    public interface _DPICOCXEvents_Event
+    {
+    }
+
+    /// <summary>
+    /// The coclass interface: <c>new PICOCX()</c> creates a PICOCXClass. It shares _DPICOCX's IID.
+    /// </summary>
+    [global::System.Runtime.InteropServices.ComImportAttribute()]
+    [global::System.Runtime.InteropServices.GuidAttribute("65729F97-7CF3-11d4-9C0A-0090CCA09F35")]
+    [global::System.Runtime.InteropServices.CoClassAttribute(typeof(PICOCXLib.PICOCXClass))]
+    public interface PICOCX : _DPICOCX, _DPICOCXEvents_Event
+    {
+    }
+
     #endregion
 }
