@@ -1,5 +1,3 @@
-<Assembly: CollectionBehavior(DisableTestParallelization:=True)>
-
 ''' <summary>
 ''' The forms, the start and the shared DAO engine, reached as the program reaches them.
 ''' </summary>
