@@ -4,7 +4,7 @@
 Friend Class Form1
     Inherits System.Windows.Forms.Form
 
-    Friend WithEvents Picture1 As New PictureBox With {.Size = New System.Drawing.Size(320, 240)}
+    Friend WithEvents Picture1 As New PictureBox With {.Size = New System.Drawing.Size(280, 200)}
 
     Public Sub New()
         Me.Controls.Add(Picture1)
