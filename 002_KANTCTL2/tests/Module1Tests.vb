@@ -9,7 +9,7 @@ Public Class Module1Tests
     Public Sub Waits_CountAndLastAtLeastTheTimeAsked()
         Dim clock = Stopwatch.StartNew()
         Assert.Equal(200.0, Module1.sleepTimer(0.2F))
-        Assert.True(clock.ElapsedMilliseconds >= 199)
+        Assert.True(clock.ElapsedMilliseconds >= 200)
 
         clock.Restart()
         Assert.Equal(25.0, Module1.WaitTimer1(0.25F))
