@@ -154,6 +154,7 @@ lerr1:
         ms = CInt(sc * 1000)
         cn = CInt(GetTickCount)
         end_cn = cn + ms
+        now_cn = cn
         Do Until now_cn > end_cn
             Sleep(10)
             now_cn = GetTickCount
@@ -205,6 +206,7 @@ lerr1:
         g = AutoGraphics(Form1.Picture1)
         ' Color.Empty has all ARGB components zero, so the image becomes transparent.
         g.Clear(System.Drawing.Color.Empty)
+        g.Dispose()
     End Sub
 
     ''' <summary>

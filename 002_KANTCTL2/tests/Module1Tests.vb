@@ -19,6 +19,12 @@ Public Class Module1Tests
         clock.Restart()
         Module1.WaitTimer(0.2F)
         Assert.True(clock.ElapsedMilliseconds >= 200)
+        ' After about 24.8 days of uptime the signed tick count is negative.
+        Environment.SetEnvironmentVariable("KERNEL32_TICKS_FROM", "3000000000")
+        clock.Restart()
+        Module1.WaitTimer(0.2F)
+        Assert.True(clock.ElapsedMilliseconds >= 200)
+        Environment.SetEnvironmentVariable("KERNEL32_TICKS_FROM", Nothing)
 
         clock.Restart()
         Assert.Equal(20.0, Module1.WaitTimer2(0.2F))

@@ -2,6 +2,7 @@
    declares, Sleep and GetTickCount, done with POSIX clocks. */
 #include <errno.h>
 #include <stdint.h>
+#include <stdlib.h>
 #include <time.h>
 
 void Sleep(uint32_t ms)
@@ -11,10 +12,17 @@ void Sleep(uint32_t ms)
         ;
 }
 
-/* Milliseconds from a monotonic clock, wrapping at 2^32 as Windows' count does. */
+/* Milliseconds from a monotonic clock, wrapping at 2^32 as Windows' count does. Where
+   KERNEL32_TICKS_FROM is set, the count runs on from that value since the first call, as on a
+   machine that has been up that long. */
 uint32_t GetTickCount(void)
 {
+    static uint64_t first;
+    const char *from = getenv("KERNEL32_TICKS_FROM");
     struct timespec now;
     clock_gettime(CLOCK_MONOTONIC, &now);
-    return (uint32_t)((uint64_t)now.tv_sec * 1000 + now.tv_nsec / 1000000);
+    uint64_t ms = (uint64_t)now.tv_sec * 1000 + now.tv_nsec / 1000000;
+    if (!first)
+        first = ms;
+    return (uint32_t)(from ? strtoull(from, NULL, 10) + ms - first : ms);
 }
