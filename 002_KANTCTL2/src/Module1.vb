@@ -33,10 +33,9 @@ Module Module1
 
 
     Public Sub WavePlay(ByRef FileName As String)
-        Dim retwrd As Int16
         ' Flag 1 is SND_ASYNC, so this returns while the sound is still playing. The result is not
         ' checked.
-        retwrd = (sndPlaySound(FileName, 1))
+        sndPlaySound(FileName, 1)
 
     End Sub
 
@@ -138,7 +137,7 @@ lerr1:
     ''' </summary>
     Public Function sleepTimer(ByRef sc As Single) As Double
         Dim msec As Int32
-        msec = CSng(sc * 1000)
+        msec = sc * 1000
         Sleep(msec)
         sleepTimer = msec
     End Function
@@ -152,7 +151,7 @@ lerr1:
         Dim end_cn As Int32
         Dim now_cn As Int32
         ms = CInt(sc * 1000)
-        cn = CInt(GetTickCount)
+        cn = GetTickCount
         end_cn = cn + ms
         now_cn = cn
         Do Until now_cn > end_cn
@@ -198,7 +197,7 @@ lerr1:
         If picSource.Image Is Nothing Then
             picSource.Image = New System.Drawing.Bitmap(picSource.ClientRectangle.Width, picSource.ClientRectangle.Height)
         End If
-        AutoGraphics = System.Drawing.Graphics.FromImage(CType(picSource.Image, System.Drawing.Image))
+        AutoGraphics = System.Drawing.Graphics.FromImage(picSource.Image)
     End Function
 
     Public Sub Picture1_Cls()
@@ -219,20 +218,20 @@ lerr1:
         Dim bak_state As Int16
         Dim wk_filenum As Int16
         On Error GoTo noploge
-        f_len = FileLen((My.Application.Info.DirectoryPath & "\" & log_file))
+        f_len = FileLen(My.Application.Info.DirectoryPath & "\" & log_file)
         bak_state = 0
         On Error GoTo nopp
-        f_len = FileLen((My.Application.Info.DirectoryPath & "\" & log_bak_file))
+        f_len = FileLen(My.Application.Info.DirectoryPath & "\" & log_bak_file)
         bak_state = 1
 nopp:
         ' From here on, errors go to the caller.
         On Error GoTo 0
-        If FileLen((My.Application.Info.DirectoryPath & "\" & log_file)) >= 1000000 Then
+        If FileLen(My.Application.Info.DirectoryPath & "\" & log_file) >= 1000000 Then
             If bak_state = 1 Then
                 ' The old backup is deleted first because Rename fails when the target exists.
-                Kill((My.Application.Info.DirectoryPath & "\" & log_bak_file))
+                Kill(My.Application.Info.DirectoryPath & "\" & log_bak_file)
             End If
-            Rename((My.Application.Info.DirectoryPath & "\" & log_file), (My.Application.Info.DirectoryPath & "\" & log_bak_file))
+            Rename(My.Application.Info.DirectoryPath & "\" & log_file, My.Application.Info.DirectoryPath & "\" & log_bak_file)
         End If
 noploge:
         wk_filenum = FreeFile()
