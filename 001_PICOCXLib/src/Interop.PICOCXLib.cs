@@ -46,13 +46,11 @@ namespace PICOCXLib
             // Guid(byte[]) needs exactly 16 bytes. The first three groups are read little-endian,
             // so this array cannot be compared with a hyphenated GUID string by reading it left to
             // right. Keep it byte-for-byte as it is.
-            global::System.Guid gUID = new global::System.Guid(new byte[] { 0x98, 0x9f, 0x72, 0x65, 0xf3, 0x7c, 0xd4, 0x11, 0x9c, 0x0a, 0, 0x90, 0xcc, 0xa0, 0x9f, 0x35 });
+            global::System.Guid guid = new global::System.Guid(new byte[] { 0x98, 0x9f, 0x72, 0x65, 0xf3, 0x7c, 0xd4, 0x11, 0x9c, 0x0a, 0, 0x90, 0xcc, 0xa0, 0x9f, 0x35 });
             // If the container does not expose this event interface, the failure HRESULT surfaces
             // as a COMException here. In that case none of the fields below get set.
-            this.m_ConnectionPointContainer.FindConnectionPoint(ref gUID, out point);
-            // The cast keeps the reference as the ComTypes interface type, so callers can use
-            // Advise and Unadvise on it directly.
-            this.m_ConnectionPoint = (global::System.Runtime.InteropServices.ComTypes.IConnectionPoint) point;
+            this.m_ConnectionPointContainer.FindConnectionPoint(ref guid, out point);
+            this.m_ConnectionPoint = point;
             // The sink helpers created for this connection point are held here. Each one carries
             // its own cookie.
             this.m_aEventSinkHelpers = new global::System.Collections.ArrayList();
